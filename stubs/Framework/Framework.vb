@@ -88,10 +88,15 @@ Namespace MicroFour.StrataFrame.Business
         Friend ReadOnly CurrentDataTable As New DataTable
         Friend ReadOnly Bindings As New List(Of Binding)
         Friend IsEditing As Boolean
+        Friend Refreshing As Boolean
 
         Public Sub New()
             ' A changed field shows at once in every control bound to this object.
-            AddHandler CurrentDataTable.ColumnChanged, Sub() Bindings.ForEach(Sub(binding) binding.ReadValue())
+            AddHandler CurrentDataTable.ColumnChanged, Sub()
+                                                           Refreshing = True
+                                                           Bindings.ForEach(Sub(binding) binding.ReadValue())
+                                                           Refreshing = False
+                                                       End Sub
         End Sub
 
         Public Sub New(ByVal container As IContainer)
@@ -196,9 +201,33 @@ Namespace MicroFour.StrataFrame.UI.Windows.Forms
                     .Value = row(settings.ValueMember)}).ToList()
             End If
             If BusinessObject IsNot Nothing Then
-                BusinessObject.Bindings.Add(DataBindings.Add(BindingProperty, BusinessObject, BindingField, False, DataSourceUpdateMode.OnPropertyChanged))
+                BusinessObject.Bindings.Add(DataBindings.Add(BindingProperty, BusinessObject, BindingField, False, DataSourceUpdateMode.Never))
                 Enabled = BusinessObject.IsEditing
             End If
         End Sub
+
+        ''' <summary>
+        ''' A chosen item is written to the bound field at once, but not while the control is showing that field.
+        ''' </summary>
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If BusinessObject IsNot Nothing AndAlso Not BusinessObject.Refreshing Then
+                For Each binding As Binding In DataBindings
+                    binding.WriteValue()
+                Next
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' A DropDownList shows only the items of its list: any other text leaves it blank.
+        ''' </summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                If DropDownStyle = ComboBoxStyle.DropDownList Then SelectedIndex = FindStringExact(value) Else MyBase.Text = value
+            End Set
+        End Property
     End Class
 End Namespace
