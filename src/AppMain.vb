@@ -29,7 +29,7 @@ Public NotInheritable Class AppMain
 
     End Sub
 
-#Region "Evemts Handlers Called by the AppMain"
+#Region "Events Handlers Called by the AppMain"
     Private Shared Sub SetDataSources()
         ConnectionManager.ApplicationKey = "StrataFrameSample"
         ConnectionManager.ApplicationDefaultTitle = "ComboSample Connection"
