@@ -14,7 +14,7 @@ Public Class CustomersBO
     ''' Fills the business object with the first 100 customers, by key.
     ''' </summary>
     Public Sub FillTop100()
-        FillDataTable("SELECT * FROM Customers ORDER BY cust_pk LIMIT 100")
+        FillDataTable("SELECT * FROM Customers ORDER BY cust_pk OFFSET 0 ROWS FETCH NEXT 100 ROWS ONLY")
     End Sub
 
     Public Property cust_LastName() As String
